@@ -191,7 +191,7 @@ Public Class main
             End If
         Catch ex As Exception
             ' Resets the timer and progress bar so the form does not stay in its busy state.
-            message.Show()
+            messageerror.Show()
             Me.Cursor = Cursors.Default
             timrres.Enabled = False
             progress.Value = 0

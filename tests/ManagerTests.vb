@@ -1,0 +1,47 @@
+Imports System.Windows.Forms
+Imports Xunit
+Imports QRM_Manager.My
+
+Public Class ManagerTests
+    Inherits StoreTest
+
+    Private Shared Function Cells(ByVal row As ListViewItem) As String()
+        Return row.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(c) c.Text).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub ListsEachPointWithDateDescriptionAndType()
+        AddPoint(1, "20261210083000.000000+000", 0, "Installed app")
+        AddPoint(2, "20261211093000.500000+000", 12, "Settings changed")
+        AddPoint(3, "20261212103000.000000+000", 16, "Before update")
+        MyProject.Forms.main.Show()
+        Dim rows = MyProject.Forms.main.listrespoints.Items
+        Assert.Equal(3, rows.Count)
+        Assert.Equal({"1", CStr(New DateTime(2026, 12, 10, 8, 30, 0, DateTimeKind.Utc).ToLocalTime()), "Installed app", "Application Install"}, Cells(rows(0)))
+        Assert.Equal({"2", CStr(New DateTime(2026, 12, 11, 9, 30, 0, 500, DateTimeKind.Utc).ToLocalTime()), "Settings changed", "Modify Settings"}, Cells(rows(1)))
+        Assert.Equal({"3", CStr(New DateTime(2026, 12, 12, 10, 30, 0, DateTimeKind.Utc).ToLocalTime()), "Before update", "Manual"}, Cells(rows(2)))
+    End Sub
+
+    <Fact>
+    Public Sub EmptyStoreShowsThePlaceholderRow()
+        MyProject.Forms.main.Show()
+        Dim rows = MyProject.Forms.main.listrespoints.Items
+        Assert.Equal(1, rows.Count)
+        Assert.Equal({"0", "There are no Restore Points", "Click Create to create one"}, Cells(rows(0)))
+    End Sub
+
+    <Fact>
+    Public Sub AboutOpensTheAboutBox()
+        MyProject.Forms.main.Show()
+        MyProject.Forms.main.btnabout.PerformClick()
+        Assert.True(MyProject.Forms.about.Visible)
+        Assert.Equal("Version " & GetType(QRM_Manager.main).Assembly.GetName().Version.ToString(), MyProject.Forms.about.lblversion.Text)
+        MyProject.Forms.about = Nothing
+    End Sub
+
+    Public Overrides Sub Dispose()
+        MyProject.Forms.main = Nothing
+        MyBase.Dispose()
+    End Sub
+
+End Class

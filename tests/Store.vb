@@ -1,0 +1,26 @@
+Imports System.IO
+
+<Assembly: Xunit.CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Each test gets its own System Restore store, named by SYSTEMRESTORE_DIR.
+''' </summary>
+Public MustInherit Class StoreTest
+    Implements IDisposable
+
+    Protected ReadOnly store As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+
+    Public Sub New()
+        Directory.CreateDirectory(store)
+        Environment.SetEnvironmentVariable("SYSTEMRESTORE_DIR", store)
+    End Sub
+
+    Protected Sub AddPoint(ByVal sequence As Integer, ByVal creationTime As String, ByVal type As Integer, ByVal description As String)
+        File.WriteAllLines(Path.Combine(store, CStr(sequence)), {creationTime, CStr(type), description})
+    End Sub
+
+    Public Overridable Sub Dispose() Implements IDisposable.Dispose
+        Directory.Delete(store, True)
+    End Sub
+
+End Class
