@@ -2,6 +2,7 @@
 ' root\default:SystemRestore that GetObject("winmgmts:...") gives on Windows.
 ' The store is the folder named by SYSTEMRESTORE_DIR (else ~/.systemrestore): one file a restore
 ' point, named by its sequence number, holding CreationTime, RestorePointType and Description, one a line.
+Imports System.Globalization
 Imports System.IO
 
 Public Module SystemRestoreStandIn
@@ -40,6 +41,19 @@ Public Class SystemRestore
         Next
         points.Sort(Function(a, b) a.SequenceNumber.CompareTo(b.SequenceNumber))
         Return points
+    End Function
+
+    ''' <summary>
+    ''' Adds a point with the next sequence number, created now (UTC), and gives 0. Throws when
+    ''' the store cannot be written, as a failing WMI call does.
+    ''' </summary>
+    Public Function CreateRestorePoint(ByVal Description As String, ByVal RestorePointType As Integer, ByVal EventType As Integer) As Integer
+        Dim points As List(Of RestorePoint) = InstancesOf("SystemRestore")
+        Dim sequence As Integer = 1
+        If points.Count > 0 Then sequence = points(points.Count - 1).SequenceNumber + 1
+        Directory.CreateDirectory(StoreDir())
+        File.WriteAllLines(Path.Combine(StoreDir(), CStr(sequence)), {DateTime.UtcNow.ToString("yyyyMMddHHmmss.ffffff", CultureInfo.InvariantCulture) & "+000", CStr(RestorePointType), Description})
+        Return 0
     End Function
 
 End Class

@@ -1,3 +1,4 @@
+Imports System.IO
 Imports System.Windows.Forms
 Imports Xunit
 Imports QRM_Manager.My
@@ -39,8 +40,41 @@ Public Class ManagerTests
         MyProject.Forms.about = Nothing
     End Sub
 
+    <Fact>
+    Public Sub CreateStoresTheTypedNameAndListsIt()
+        MyProject.Forms.main.Show()
+        MyProject.Forms.main.btnmkpoints.PerformClick()
+        MyProject.Forms.nameit.txtname.Text = "Before driver update"
+        MyProject.Forms.nameit.btncreate.PerformClick()
+        Assert.True(MyProject.Forms.main.progress.Visible)
+        Assert.False(MyProject.Forms.main.btnclose.Enabled)
+        PumpUntil(Function() Not MyProject.Forms.main.timrres.Enabled)
+        Assert.Equal({"16", "Before driver update"}, File.ReadAllLines(Path.Combine(store, "1")).Skip(1))
+        Dim rows = MyProject.Forms.main.listrespoints.Items
+        Assert.Equal(1, rows.Count)
+        Assert.Equal({"1", "Before driver update", "Manual"}, Cells(rows(0)).Where(Function(c, i) i <> 1))
+        Assert.StartsWith("Restore Point generated at ", MyProject.Forms.main.Text)
+        Assert.True(MyProject.Forms.main.btnclose.Enabled)
+        Assert.False(MyProject.Forms.main.progress.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub CreateThatFailsShowsTheErrorFormAndResets()
+        MakeStoreUnwritable()
+        MyProject.Forms.main.Show()
+        MyProject.Forms.main.btnmkpoints.PerformClick()
+        MyProject.Forms.nameit.btncreate.PerformClick()
+        PumpUntil(Function() Not MyProject.Forms.main.timrres.Enabled)
+        Assert.True(MyProject.Forms.messageerror.Visible)
+        Assert.Equal(0, MyProject.Forms.main.progress.Value)
+        Assert.False(MyProject.Forms.main.progress.Visible)
+        Assert.Equal(Cursors.Default, MyProject.Forms.main.Cursor)
+    End Sub
+
     Public Overrides Sub Dispose()
         MyProject.Forms.main = Nothing
+        MyProject.Forms.nameit = Nothing
+        MyProject.Forms.messageerror = Nothing
         MyBase.Dispose()
     End Sub
 

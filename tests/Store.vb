@@ -19,6 +19,24 @@ Public MustInherit Class StoreTest
         File.WriteAllLines(Path.Combine(store, CStr(sequence)), {creationTime, CStr(type), description})
     End Sub
 
+    ''' <summary>
+    ''' Points SYSTEMRESTORE_DIR below a plain file, where nothing can be written.
+    ''' </summary>
+    Protected Sub MakeStoreUnwritable()
+        File.WriteAllText(Path.Combine(store, "file"), "")
+        Environment.SetEnvironmentVariable("SYSTEMRESTORE_DIR", Path.Combine(store, "file", "store"))
+    End Sub
+
+    ''' <summary>
+    ''' Pumps window messages, so that timers tick, until done gives True or a minute has passed.
+    ''' </summary>
+    Protected Shared Sub PumpUntil(ByVal done As Func(Of Boolean))
+        Dim limit As DateTime = DateTime.Now.AddMinutes(1)
+        While Not done() AndAlso DateTime.Now < limit
+            System.Windows.Forms.Application.DoEvents()
+        End While
+    End Sub
+
     Public Overridable Sub Dispose() Implements IDisposable.Dispose
         Directory.Delete(store, True)
     End Sub

@@ -150,7 +150,7 @@ Public Class main
     ''' Every branch disables timrres, so one tick runs the whole create step and it does not
     ''' repeat.
     ''' </summary>
-    Sub timrres_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Sub timrres_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles timrres.Tick
         Dim objwmi1 As Object
         objwmi1 = GetObject("winmgmts:\\.\root\default:Systemrestore")
         Try
