@@ -1,5 +1,5 @@
 ' Stand-in for Windows' System Restore, compiled into both programs off Windows only: the WMI class
-' root\default:SystemRestore that GetObject("winmgmts:...") gives on Windows.
+' root\default:SystemRestore that GetObject("winmgmts:...") gives on Windows, and System.Management's ManagementClass.
 ' The store is the folder named by SYSTEMRESTORE_DIR (else ~/.systemrestore): one file a restore
 ' point, named by its sequence number, holding CreationTime, RestorePointType and Description, one a line.
 Imports System.Globalization
@@ -56,6 +56,16 @@ Public Class SystemRestore
         Return 0
     End Function
 
+    ''' <summary>
+    ''' Records SequenceNumber as the pending restore (the file "pending" in the store) and gives 0,
+    ''' or ERROR_FILE_NOT_FOUND (2) when there is no such point.
+    ''' </summary>
+    Public Function Restore(ByVal SequenceNumber As Integer) As Integer
+        If Not File.Exists(Path.Combine(StoreDir(), CStr(SequenceNumber))) Then Return 2
+        File.WriteAllText(Path.Combine(StoreDir(), "pending"), CStr(SequenceNumber))
+        Return 0
+    End Function
+
 End Class
 
 Public Class RestorePoint
@@ -63,4 +73,13 @@ Public Class RestorePoint
     Public CreationTime As String
     Public RestorePointType As Integer
     Public Description As String
+End Class
+
+''' <summary>
+''' Stands in for System.Management's ManagementClass, which Mono does not implement: the
+''' constructor alone.
+''' </summary>
+Public Class ManagementClass
+    Public Sub New(ByVal path As String, ByVal className As String, ByVal options As System.Management.ObjectGetOptions)
+    End Sub
 End Class

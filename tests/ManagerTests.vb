@@ -71,6 +71,44 @@ Public Class ManagerTests
         Assert.Equal(Cursors.Default, MyProject.Forms.main.Cursor)
     End Sub
 
+    Private Sub ShowThreePoints()
+        AddPoint(1, "20261210083000.000000+000", 0, "First")
+        AddPoint(2, "20261211093000.000000+000", 12, "Second")
+        AddPoint(3, "20261212103000.000000+000", 16, "Third")
+        MyProject.Forms.main.Show()
+    End Sub
+
+    <Fact>
+    Public Sub DeleteRemovesTheSelectedPoint()
+        ShowThreePoints()
+        MyProject.Forms.main.listrespoints.Items(1).Selected = True
+        MyProject.Forms.main.btnrmvres.PerformClick()
+        Assert.Equal({"1", "3"}, Directory.GetFiles(store).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(n) n))
+        Assert.Equal({"First", "Third"}, MyProject.Forms.main.listrespoints.Items.Cast(Of ListViewItem).Select(Function(r) r.SubItems(2).Text))
+    End Sub
+
+    <Fact>
+    Public Sub RestoreRecordsThePendingPointAndRestartsThroughTheStandIn()
+        Dim stubs As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "stubs"))
+        Assert.True(File.Exists(Path.Combine(stubs, "shutdown")))
+        Environment.SetEnvironmentVariable("PATH", stubs & Path.PathSeparator & Environment.GetEnvironmentVariable("PATH"))
+        ShowThreePoints()
+        MyProject.Forms.main.listrespoints.Items(2).Selected = True
+        MyProject.Forms.main.btnrespoints.PerformClick()
+        Assert.Equal("3", File.ReadAllText(Path.Combine(store, "pending")))
+        PumpUntil(Function() File.Exists(Path.Combine(store, "shutdown")))
+        Assert.Equal("-r -t 00", File.ReadAllText(Path.Combine(store, "shutdown")).Trim())
+    End Sub
+
+    <Fact>
+    Public Sub DeleteAndRestoreWithoutSelectionDoNothing()
+        ShowThreePoints()
+        MyProject.Forms.main.btnrmvres.PerformClick()
+        MyProject.Forms.main.btnrespoints.PerformClick()
+        Assert.Equal(3, Directory.GetFiles(store).Length)
+        Assert.Equal(3, MyProject.Forms.main.listrespoints.Items.Count)
+    End Sub
+
     Public Overrides Sub Dispose()
         MyProject.Forms.main = Nothing
         MyProject.Forms.nameit = Nothing
