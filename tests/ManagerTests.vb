@@ -10,17 +10,21 @@ Public Class ManagerTests
         Return row.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(c) c.Text).ToArray()
     End Function
 
+    Private Sub ShowThreePoints()
+        AddPoint(1, "20261210083000.000000+000", 0, "First")
+        AddPoint(2, "20261211093000.500000+000", 12, "Second")
+        AddPoint(3, "20261212103000.000000+000", 16, "Third")
+        MyProject.Forms.main.Show()
+    End Sub
+
     <Fact>
     Public Sub ListsEachPointWithDateDescriptionAndType()
-        AddPoint(1, "20261210083000.000000+000", 0, "Installed app")
-        AddPoint(2, "20261211093000.500000+000", 12, "Settings changed")
-        AddPoint(3, "20261212103000.000000+000", 16, "Before update")
-        MyProject.Forms.main.Show()
+        ShowThreePoints()
         Dim rows = MyProject.Forms.main.listrespoints.Items
         Assert.Equal(3, rows.Count)
-        Assert.Equal({"1", CStr(New DateTime(2026, 12, 10, 8, 30, 0, DateTimeKind.Utc).ToLocalTime()), "Installed app", "Application Install"}, Cells(rows(0)))
-        Assert.Equal({"2", CStr(New DateTime(2026, 12, 11, 9, 30, 0, 500, DateTimeKind.Utc).ToLocalTime()), "Settings changed", "Modify Settings"}, Cells(rows(1)))
-        Assert.Equal({"3", CStr(New DateTime(2026, 12, 12, 10, 30, 0, DateTimeKind.Utc).ToLocalTime()), "Before update", "Manual"}, Cells(rows(2)))
+        Assert.Equal({"1", CStr(New DateTime(2026, 12, 10, 8, 30, 0, DateTimeKind.Utc).ToLocalTime()), "First", "Application Install"}, Cells(rows(0)))
+        Assert.Equal({"2", CStr(New DateTime(2026, 12, 11, 9, 30, 0, 500, DateTimeKind.Utc).ToLocalTime()), "Second", "Modify Settings"}, Cells(rows(1)))
+        Assert.Equal({"3", CStr(New DateTime(2026, 12, 12, 10, 30, 0, DateTimeKind.Utc).ToLocalTime()), "Third", "Manual"}, Cells(rows(2)))
     End Sub
 
     <Fact>
@@ -69,13 +73,6 @@ Public Class ManagerTests
         Assert.Equal(0, MyProject.Forms.main.progress.Value)
         Assert.False(MyProject.Forms.main.progress.Visible)
         Assert.Equal(Cursors.Default, MyProject.Forms.main.Cursor)
-    End Sub
-
-    Private Sub ShowThreePoints()
-        AddPoint(1, "20261210083000.000000+000", 0, "First")
-        AddPoint(2, "20261211093000.000000+000", 12, "Second")
-        AddPoint(3, "20261212103000.000000+000", 16, "Third")
-        MyProject.Forms.main.Show()
     End Sub
 
     <Fact>
