@@ -13,6 +13,7 @@ Public Class PlusTests
         MyProject.Forms.main.btnmkpoints2.PerformClick()
         Assert.Equal({"16", "Before cleanup"}, File.ReadAllLines(Path.Combine(store, "1")).Skip(1))
         Assert.Equal(100, MyProject.Forms.main.progress.Value)
+        Assert.StartsWith("Restore Point generated at ", MyProject.Forms.main.Text)
     End Sub
 
     <Fact>
@@ -24,6 +25,7 @@ Public Class PlusTests
         Assert.False(MyProject.Forms.main.timrres.Enabled)
         Assert.Equal(0, MyProject.Forms.main.progress.Value)
         Assert.Equal(Cursors.Default, MyProject.Forms.main.Cursor)
+        Assert.Equal("QRM Plus", MyProject.Forms.main.Text)
     End Sub
 
     Public Overrides Sub Dispose()

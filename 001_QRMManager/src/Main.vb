@@ -24,20 +24,21 @@ Public Class main
         Dim ts As DateTime
         Dim pl As Int32
         Dim timeZone As String
+        ' The list is rebuilt with no row selected, so Label1 holds no sequence number either.
+        Label1.Text = ""
 
         For Each o In GetObject("winmgmts:{impersonationLevel=impersonate}!root/default").InstancesOf("SystemRestore")
             'Add the sequence number to the first column
             listrespoints.Items.Add(o.sequencenumber)
             'Add the date and time
             str = o.creationtime
-            ' The format below expects two offset digits after the first 22 characters, which end
-            ' with the offset sign. D2 pads a value under 10, but a value of 100 or more stays
-            ' three digits and ParseExact then throws.
+            ' The first 22 characters end with the offset sign, and the three digits after it are
+            ' the offset in minutes, which becomes hours and minutes for the format's zzz.
             pl = Abs(Integer.Parse(str.Substring(22, 3)))
-            timeZone = pl.ToString("D2")
+            timeZone = (pl \ 60).ToString("D2") & ":" & (pl Mod 60).ToString("D2")
             str = str.Substring(0, 22) + timeZone
             ' InvariantCulture keeps parsing independent of the user's regional settings.
-            ts = DateTime.ParseExact(str, "yyyyMMddHHmmss.ffffffzz", System.Globalization.CultureInfo.InvariantCulture)
+            ts = DateTime.ParseExact(str, "yyyyMMddHHmmss.ffffffzzz", System.Globalization.CultureInfo.InvariantCulture)
             ' Count - 1 is the row just added. Sub-items must follow the column order Sequence,
             ' Date and Time, Description, Type. The Sequence column has width 0, so it is hidden,
             ' but delete and restore read its text.
@@ -96,6 +97,7 @@ Public Class main
         ' Text converts implicitly to Integer, and non-numeric text throws InvalidCastException.
         Dim objpr As Integer = listrespoints.SelectedItems(0).Text
         Dim objrv As Integer = SRRemoveRestorePoint(objpr)
+        If objrv <> 0 Then MsgBox("There was a problem deleting the Restore Point. Check your settings and try again")
         Dim managementClass As New ManagementClass("\\.\root\default", "systemrestore", New ObjectGetOptions)
         ' ListResPnts only appends rows, so the list must be cleared first or every point would
         ' appear twice.
@@ -108,18 +110,20 @@ Public Class main
 
 
         Dim rpnum As Integer
-        ' Label1 holds the sequence number of the last selected row and sits outside the form's
-        ' visible area. A non-numeric value skips the restore.
+        ' Label1 holds the sequence number of the selected row and sits outside the form's
+        ' visible area. A non-numeric value, as when no row is selected, skips the restore.
         If Not Integer.TryParse(Label1.Text, rpnum) Then Exit Sub
 
         objWMIService = GetObject("winmgmts:\\.\root\Default:SystemRestore")
         RetVal = objWMIService.Restore(rpnum)
-        ' The rollback takes effect when Windows restarts, and the restart starts with no delay.
-        Diagnostics.Process.Start("shutdown", "-r -t 00")
+        ' The rollback takes effect when Windows restarts, so a Restore that succeeded (0) restarts
+        ' with no delay.
+        If RetVal = 0 Then Diagnostics.Process.Start("shutdown", "-r -t 00")
     End Sub
 
     Private Sub listrespoints_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles listrespoints.SelectedIndexChanged
         Dim Count As Decimal = 0
+        Label1.Text = ""
         For Each o In GetObject("winmgmts:root/default").InstancesOf("SystemRestore")
             If listrespoints.SelectedItems.Count() > 0 Then
                 Label1.Text = listrespoints.SelectedItems(0).Text

@@ -49,14 +49,15 @@ Public Class main
                 Me.Cursor = Cursors.Default
                 timrres.Enabled = False
                 progress.Value = 0
+                Me.Text = "QRM Plus"
             End If
         Catch ex As Exception
             messageerror.Show()
             Me.Cursor = Cursors.Default
             timrres.Enabled = False
             progress.Value = 0
+            Me.Text = "QRM Plus"
         End Try
-        Me.Text = "QRM Plus:  Restore Point generated"
     End Sub
 
     Private Sub btnclose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnclose.Click
