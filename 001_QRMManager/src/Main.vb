@@ -2,27 +2,21 @@ Imports Microsoft.VisualBasic
 Imports System.Math
 Imports System.Threading.Thread
 Imports System.Management
-Imports System.Management.ManagementClass
-Imports System.IO
-Imports System.Management.SelectQuery
 Imports System.Globalization
-Imports System.Runtime.InteropServices
 
 Public Class main
     Public Declare Function SRRemoveRestorePoint Lib "Srclient.dll" (ByVal index As Int32) As Int32
     'List the restore points at form load
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub main_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ListResPnts()
     End Sub
     Public Sub ListResPnts()
-        'Initialize the count variable
-        Dim count As Decimal = 0
         'Get an object which is the collection of System Restore Points
         'and loop through each restore point in the collection.
-        Dim o, d
+        Dim o
         Dim str As String
         Dim ts As DateTime
-        Dim pl As Int32
+        Dim offsetMinutes As Int32
         Dim timeZone As String
         ' The list is rebuilt with no row selected, so Label1 holds no sequence number either.
         Label1.Text = ""
@@ -34,11 +28,11 @@ Public Class main
             str = o.creationtime
             ' The first 22 characters end with the offset sign, and the three digits after it are
             ' the offset in minutes, which becomes hours and minutes for the format's zzz.
-            pl = Abs(Integer.Parse(str.Substring(22, 3)))
-            timeZone = (pl \ 60).ToString("D2") & ":" & (pl Mod 60).ToString("D2")
+            offsetMinutes = Abs(Integer.Parse(str.Substring(22, 3)))
+            timeZone = (offsetMinutes \ 60).ToString("D2") & ":" & (offsetMinutes Mod 60).ToString("D2")
             str = str.Substring(0, 22) + timeZone
             ' InvariantCulture keeps parsing independent of the user's regional settings.
-            ts = DateTime.ParseExact(str, "yyyyMMddHHmmss.ffffffzzz", System.Globalization.CultureInfo.InvariantCulture)
+            ts = DateTime.ParseExact(str, "yyyyMMddHHmmss.ffffffzzz", CultureInfo.InvariantCulture)
             ' Count - 1 is the row just added. Sub-items must follow the column order Sequence,
             ' Date and Time, Description, Type. The Sequence column has width 0, so it is hidden,
             ' but delete and restore read its text.
@@ -95,9 +89,9 @@ Public Class main
         ' Without a selection, SelectedItems(0) would throw.
         If listrespoints.SelectedItems.Count = 0 Then Exit Sub
         ' Text converts implicitly to Integer, and non-numeric text throws InvalidCastException.
-        Dim objpr As Integer = listrespoints.SelectedItems(0).Text
-        Dim objrv As Integer = SRRemoveRestorePoint(objpr)
-        If objrv <> 0 Then MsgBox("There was a problem deleting the Restore Point. Check your settings and try again")
+        Dim rpnum As Integer = listrespoints.SelectedItems(0).Text
+        Dim RetVal As Integer = SRRemoveRestorePoint(rpnum)
+        If RetVal <> 0 Then MsgBox("There was a problem deleting the Restore Point. Check your settings and try again")
         Dim managementClass As New ManagementClass("\\.\root\default", "systemrestore", New ObjectGetOptions)
         ' ListResPnts only appends rows, so the list must be cleared first or every point would
         ' appear twice.
@@ -105,7 +99,7 @@ Public Class main
         ListResPnts()
     End Sub
     Private Sub btnrespoints_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnrespoints.Click
-        Dim objWMIService As New Object
+        Dim objWMIService As Object
         Dim RetVal As Object
 
 
@@ -122,7 +116,6 @@ Public Class main
     End Sub
 
     Private Sub listrespoints_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles listrespoints.SelectedIndexChanged
-        Dim Count As Decimal = 0
         Label1.Text = ""
         For Each o In GetObject("winmgmts:root/default").InstancesOf("SystemRestore")
             If listrespoints.SelectedItems.Count() > 0 Then
@@ -155,10 +148,10 @@ Public Class main
     ''' repeat.
     ''' </summary>
     Sub timrres_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles timrres.Tick
-        Dim objwmi1 As Object
-        objwmi1 = GetObject("winmgmts:\\.\root\default:Systemrestore")
+        Dim objWMIService As Object
+        objWMIService = GetObject("winmgmts:\\.\root\default:Systemrestore")
         Try
-            If objwmi1 IsNot Nothing Then
+            If objWMIService IsNot Nothing Then
                 Me.Text = "Generating Restore Point, Please Wait."
                 ' The result is discarded; only the 3-second pause is used, and it blocks the UI
                 ' thread for that time.
@@ -172,7 +165,7 @@ Public Class main
             End If
             ' Type 16 is the value the list shows as Manual, and a return of 0 means success. If
             ' GetObject gave Nothing, this call throws and the Catch below handles it.
-            If objwmi1.CreateRestorePoint(nameit.txtname.Text, 16, 100) = 0 Then
+            If objWMIService.CreateRestorePoint(nameit.txtname.Text, 16, 100) = 0 Then
                 Me.Text = "Generating Restore Point, Please Wait..."
                 Restoring(30)
                 progress.Value = 100
