@@ -10,7 +10,7 @@ Public Class main
             System.Threading.Thread.Sleep(3000)
             Return 1
         Else
-            Return (Value * Restoring(Math.Ceiling(Value - 1)))
+            Return Value * Restoring(Math.Ceiling(Value - 1))
         End If
     End Function
 
@@ -20,9 +20,9 @@ Public Class main
     ''' </summary>
     Sub timrres_Tick(ByVal sender As Object, ByVal e As System.EventArgs)
         Try
-            Static dirobj As Object
-            dirobj = GetObject("winmgmts:\\.\root\default:Systemrestore")
-            If (Not dirobj Is Nothing) Then
+            Dim objWMIService As Object
+            objWMIService = GetObject("winmgmts:\\.\root\default:Systemrestore")
+            If objWMIService IsNot Nothing Then
                 Me.Text = "Generating Restore Point, Please Wait."
                 ' Each Restoring call pauses about three seconds, and its result is discarded.
                 Call Restoring(10)
@@ -33,11 +33,9 @@ Public Class main
                 progress.Value = 66
                 Me.Cursor = Cursors.WaitCursor
             End If
-            ' Runs even when dirobj is Nothing; the late-bound call then throws and ends in the
-            ' Catch.
-            Dim result As Object = dirobj.CreateRestorePoint(txtname.Text, 16, 100)
-            ' A result of 0 means the restore point was created.
-            If (result = 0) Then
+            ' Runs even when objWMIService is Nothing; the late-bound call then throws and ends in
+            ' the Catch. A result of 0 means the restore point was created.
+            If objWMIService.CreateRestorePoint(txtname.Text, 16, 100) = 0 Then
                 Me.Text = "Generating Restore Point, Please Wait..."
                 Call Restoring(30)
                 progress.Value = 100
